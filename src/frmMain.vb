@@ -202,7 +202,7 @@ Public Class frmMain
 
             intset = Get_Sys_ORCA2()
 
-            mnuHelpManual.Enabled = IO.File.Exists(Get_AppPath + "\manual.pdf")
+            mnuHelpManual.Enabled = IO.File.Exists(Get_AppPath2() + "\manual.pdf")
 
             ' With no server address saved, the settings dialog opens before the connection string
             ' is built, so the first run can connect in the same session.
@@ -455,7 +455,7 @@ Public Class frmMain
                             .Rows(intRow).Cells(3).Value = intKensu.ToString
                         End With
                     End If
-                    If strWIcd10CommFirst.Length > 0 AndAlso intiiii > 1 Then
+                    If strWIcd10CommFirst.Length > 0 AndAlso intiiii > 0 Then
                         intRow = intRow + 1
                         With dgvData
                             .Rows.Add()
