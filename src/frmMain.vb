@@ -338,6 +338,9 @@ Public Class frmMain
 
                 ' Both grids are emptied before the query, so a failed or empty search leaves no
                 ' rows from an earlier search.
+                ' Mono の DataGridView は RemoveAt で現在行の位置を直さず、SelectionChanged の
+                ' Set_Detail が範囲外の行を読むので、先に Clear で空にする
+                .Rows.Clear()
                 If .Rows.Count > 0 Then
                     For intCnt1 = 1 To .Rows.Count
                         Me.dgvData.Rows.RemoveAt(0)
