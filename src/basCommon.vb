@@ -83,10 +83,7 @@ Module basCommon
         Dim intRtn As Integer = 0
         Dim intRow As Integer = 0
         Try
-            If Not File.Exists(strWTemplate) Then
-                MessageBox.Show(strWTemplate & "がありません。", "印刷エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Return -1
-            End If
+            If Not File.Exists(strWTemplate) Then Throw New FileNotFoundException(strWTemplate & "がありません。")
             xlsW.Open(strWTemplate, strWSheet)
             For intCol As Integer = 0 To dgvW.Columns.Count - 1
                 xlsW.SetCell(0, intCol, dgvW.Columns(intCol).HeaderText)

@@ -47,15 +47,14 @@ Namespace VBReport.XlsReportCtrl
         End Sub
 
         ''' <summary>
-        ''' 印刷の代わりにブックを保存し、そのパスを返す
+        ''' 印刷の代わりにブックを保存する
         ''' </summary>
-        Public Function PrintOut() As String
+        Public Sub PrintOut()
             Dim strWPath As String = Path.Combine(If(TempPath = "", Path.GetTempPath(), TempPath), shW.SheetName & ".xls")
             Using fsW As New FileStream(strWPath, FileMode.Create, FileAccess.Write)
                 wbW.Write(fsW)
             End Using
-            Return strWPath
-        End Function
+        End Sub
 
     End Class
 
