@@ -15,6 +15,8 @@ Module basCommon
     Public intPassHoushiki As Integer = 0
     Public strMemberHP As String = ""
     Public strUpdateURL As String = ""
+    ' ユーザー設定 (SaveSetting/GetSetting) のアプリケーション名
+    Public Const strAppName As String = "ORCA_Byomei_ICD_Count"
 
 #End Region '変数宣言
 

@@ -18,8 +18,6 @@ Module basORCA
 
 #End Region '変数宣言
 
-    Private Const strAppName As String = "ORCA_Byomei_ICD_Count"
-
     Public Function Get_Sys_ORCA2() As Integer
         '-------------------------------------------
         ' ORCA接続設定の読込 (未保存は標準のORCAの値)

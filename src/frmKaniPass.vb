@@ -1,6 +1,5 @@
 Public Class frmKaniPass
 
-    Private Const strAppName As String = "ORCA_Byomei_ICD_Count"
     Private intDaysLeft As Integer = 0
 
     Private Sub frmKaniPass_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

@@ -49,7 +49,7 @@ Public Class StartTests
     Public Sub Pass_TrialEnded_GivesMinusOne()
         SetUser()
         intFreeDay = 7
-        SaveSetting(AppName, "Pass", "FirstDay", Date.Today.AddDays(-7).ToString("yyyyMMdd"))
+        SaveSetting(strAppName, "Pass", "FirstDay", Date.Today.AddDays(-7).ToString("yyyyMMdd"))
         Using ans As New Answerer, frmPass As New frmKaniPass
             frmPass.ShowDialog()
             Assert.Contains("試用", ans.Seen)
@@ -61,7 +61,7 @@ Public Class StartTests
     <Fact>
     Public Sub FirstStart_SettingsTypedAreSavedAndUsed()
         SetUser()
-        DeleteSetting(AppName, "ORCA")
+        DeleteSetting(strAppName, "ORCA")
         Dim act = Function(f As Form)
                       If Not TypeOf f Is frmORCASetting2_2 Then Return False
                       Dim frmS As frmORCASetting2_2 = f

@@ -46,12 +46,10 @@ End Class
 
 Friend Module TestHelper
 
-    Public Const AppName As String = "ORCA_Byomei_ICD_Count"
-
     ' 新しい試用ユーザーで、ORCA スタブ (このマシンの PostgreSQL) を設定する
     Public Sub SetUser(Optional strPort As String = "5432")
         Try
-            DeleteSetting(AppName)
+            DeleteSetting(strAppName)
         Catch ex As ArgumentException
         End Try
         strORCAIPAddress = "127.0.0.1" : strORCAPort = strPort
