@@ -35,6 +35,7 @@ Public Class frmMain
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -66,6 +67,7 @@ Public Class frmMain
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -226,7 +228,7 @@ Public Class frmMain
         Catch ex As Exception
             ' A connection failure is recognised by text in the exception message and sets
             ' NpgsqlConnOpen to False; other errors show their own message.
-            If ex.Message.IndexOf("接続の確立に失敗") > 0 Then
+            If ex.Message.IndexOf("接続の確立に失敗") >= 0 Then
                 MessageBox.Show("ORCAに接続できません。", "ORCA接続エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 NpgsqlConnOpen = False
             Else
@@ -873,6 +875,8 @@ Public Class frmMain
             ' On any error, the entries read so far stay in the table and the lists.
             Set_ICD10 = 1
             Exit Function
+        Finally
+            If objFile IsNot Nothing Then objFile.Close()
         End Try
         Set_ICD10 = 0
     End Function
