@@ -324,7 +324,7 @@ Public Class frmMain
         Dim intRow As Integer = 0
         Dim intGrRow As Integer = 0
         Dim intCnt1 As Integer = 0
-        Dim intiiii As Integer = 0
+        Dim intByomeiCnt As Integer = 0
         Dim strWIcd10Cd As String = ""
         Dim strWIcd10Nm As String = ""
         Dim strWIcd10CommFirst As String = ""
@@ -393,7 +393,7 @@ Public Class frmMain
                                     End If
                                     intKensu = 0
                                     strWIcd10GroupOld = NpgsqlDataRdr("byomei").ToString.Trim
-                                    intiiii = intiiii + 1
+                                    intByomeiCnt = intByomeiCnt + 1
 
                                 End If
 
@@ -409,13 +409,13 @@ Public Class frmMain
                                 ' built.
                                 If strWIcd10CommFirst <> NpgsqlDataRdr("icdLT").ToString.Trim.Substring(0, 3) Then
 
-                                    ' intiiii is reset to 0 when a code group starts and raised at
+                                    ' intByomeiCnt is reset to 0 when a code group starts and raised at
                                     ' each later name change. Inside the loop, a subtotal row is
                                     ' therefore written only for a group that held at least two
                                     ' disease names. Example: J00 with one name gets no subtotal;
                                     ' J06 with names A and B reaches 2 when the next group's first
                                     ' name arrives, and then gets one.
-                                    If strWIcd10CommFirst.Length > 0 AndAlso intiiii > 1 Then
+                                    If strWIcd10CommFirst.Length > 0 AndAlso intByomeiCnt > 1 Then
                                         intRow = intRow + 1
 
 
@@ -433,7 +433,7 @@ Public Class frmMain
                                     strWIcd10CommFirst = NpgsqlDataRdr("icdLT").ToString.Trim.Substring(0, 3)
                                     strWIcd10Cd = strWIcd10CommFirst.Substring(0, 3)
                                     strWIcd10Nm = Get_ICD10_Name(strWIcd10Cd)
-                                    intiiii = 0
+                                    intByomeiCnt = 0
                                 End If
 
                                 intWKensu = intWKensu + 1
@@ -460,7 +460,7 @@ Public Class frmMain
                             .Rows(intRow).Cells(3).Value = intKensu.ToString
                         End With
                     End If
-                    If strWIcd10CommFirst.Length > 0 AndAlso intiiii > 0 Then
+                    If strWIcd10CommFirst.Length > 0 AndAlso intByomeiCnt > 0 Then
                         intRow = intRow + 1
                         With dgvData
                             .Rows.Add()
