@@ -325,12 +325,11 @@ Public Class frmMain
         Dim intGrRow As Integer = 0
         Dim intCnt1 As Integer = 0
         Dim intByomeiCnt As Integer = 0
-        Dim strWIcd10Cd As String = ""
         Dim strWIcd10Nm As String = ""
         Dim strWIcd10CommFirst As String = ""
         Dim intKensu As Integer = 0
         Dim intWKensu As Integer = 0
-        Dim strWIcd10GroupOld As String = ""
+        Dim strWByomeiOld As String = ""
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -378,21 +377,21 @@ Public Class frmMain
                                 ' the code and ICD name still held in strWIcd10CommFirst and
                                 ' strWIcd10Nm. This check must stay before the code check below,
                                 ' or a closing row would be labelled with the next group's code.
-                                If strWIcd10GroupOld <> NpgsqlDataRdr("byomei").ToString.Trim Then
+                                If strWByomeiOld <> NpgsqlDataRdr("byomei").ToString.Trim Then
 
-                                    If strWIcd10GroupOld.Length > 0 Then
+                                    If strWByomeiOld.Length > 0 Then
                                         intRow = intRow + 1
 
                                         .Rows.Add()
                                         intGrRow = intGrRow + 1
                                         .Rows(intRow).Cells(0).Value = strWIcd10CommFirst
                                         .Rows(intRow).Cells(1).Value = strWIcd10Nm
-                                        .Rows(intRow).Cells(2).Value = strWIcd10GroupOld
+                                        .Rows(intRow).Cells(2).Value = strWByomeiOld
                                         .Rows(intRow).Cells(3).Value = intKensu.ToString
 
                                     End If
                                     intKensu = 0
-                                    strWIcd10GroupOld = NpgsqlDataRdr("byomei").ToString.Trim
+                                    strWByomeiOld = NpgsqlDataRdr("byomei").ToString.Trim
                                     intByomeiCnt = intByomeiCnt + 1
 
                                 End If
@@ -431,8 +430,7 @@ Public Class frmMain
                                     End If
                                     intWKensu = 0
                                     strWIcd10CommFirst = NpgsqlDataRdr("icdLT").ToString.Trim.Substring(0, 3)
-                                    strWIcd10Cd = strWIcd10CommFirst.Substring(0, 3)
-                                    strWIcd10Nm = Get_ICD10_Name(strWIcd10Cd)
+                                    strWIcd10Nm = Get_ICD10_Name(strWIcd10CommFirst)
                                     intByomeiCnt = 0
                                 End If
 
@@ -448,7 +446,7 @@ Public Class frmMain
 
                     ' 最終行
 
-                    If strWIcd10GroupOld.Length > 0 Then
+                    If strWByomeiOld.Length > 0 Then
                         intRow = intRow + 1
 
                         With dgvData
@@ -456,7 +454,7 @@ Public Class frmMain
                             intGrRow = intGrRow + 1
                             .Rows(intRow).Cells(0).Value = strWIcd10CommFirst
                             .Rows(intRow).Cells(1).Value = strWIcd10Nm
-                            .Rows(intRow).Cells(2).Value = strWIcd10GroupOld
+                            .Rows(intRow).Cells(2).Value = strWByomeiOld
                             .Rows(intRow).Cells(3).Value = intKensu.ToString
                         End With
                     End If
