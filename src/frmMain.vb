@@ -16,13 +16,13 @@ Public Class frmMain
         '-------------------------------------------
         Dim intcsv As Integer
         Dim strWFileName As String
-        Dim strWCSVFineName As String
+        Dim strWCSVFileName As String
         Try
             If dgvData.Rows.Count > 0 Then
                 ' hh is the 12-hour clock, so 15:43:48 becomes 034348 in the name.
-                strWCSVFineName = " 病名ICD10集計-" & Date.Now.ToString("yyyyMMdd-hhmmss") & ".csv"
+                strWCSVFileName = " 病名ICD10集計-" & Date.Now.ToString("yyyyMMdd-hhmmss") & ".csv"
 
-                strWFileName = Save_FileName(strWCSVFineName, Get_AppPath2, "CSVファイル(*.csv)|*.csv|すべてのファイル(*.*)|*.*", "保存ファイル名")
+                strWFileName = Save_FileName(strWCSVFileName, Get_AppPath2, "CSVファイル(*.csv)|*.csv|すべてのファイル(*.*)|*.*", "保存ファイル名")
                 ' An empty file name skips the export.
                 If strWFileName.Length > 0 Then
                     ' DGV2CSV returns 0 on success; any other value shows the failure message.
@@ -44,7 +44,7 @@ Public Class frmMain
         Dim intcsv As Integer
         Dim intcsvRow As Integer = 0
         Dim strWFileName As String
-        Dim strWCSVFineName As String
+        Dim strWCSVFileName As String
         Dim strWCode As String = ""
         Dim strWname As String = ""
         Try
@@ -55,8 +55,8 @@ Public Class frmMain
                 strWCode = dgvData.Rows(intcsvRow).Cells(0).Value.ToString
                 strWname = dgvData.Rows(intcsvRow).Cells(1).Value.ToString
 
-                strWCSVFineName = " ICD病名" & strWCode & "-" & strWname & "詳細-" & Date.Now.ToString("yyyyMMdd-hhmmss") & ".csv"
-                strWFileName = Save_FileName(strWCSVFineName, Get_AppPath2, "CSVファイル(*.csv)|*.csv|すべてのファイル(*.*)|*.*", "保存ファイル名")
+                strWCSVFileName = " ICD病名" & strWCode & "-" & strWname & "詳細-" & Date.Now.ToString("yyyyMMdd-hhmmss") & ".csv"
+                strWFileName = Save_FileName(strWCSVFileName, Get_AppPath2, "CSVファイル(*.csv)|*.csv|すべてのファイル(*.*)|*.*", "保存ファイル名")
                 If strWFileName.Length > 0 Then
                     intcsv = DGV2CSV(Me.dgvData2, strWFileName)
                     If intcsv = 0 Then
@@ -499,7 +499,7 @@ Public Class frmMain
         Dim intRow As Integer = 0
         Dim intRowAreaCnt As Integer = 0
         Dim intCnt1 As Integer = 0
-        Dim strKetsuekiCd As String = ""
+        Dim strWTenki As String = ""
         Dim strWSex As String = ""
         Dim intCnt As Integer = 0
         Try
@@ -545,15 +545,15 @@ Public Class frmMain
                             ' died, 3 stopped, anything else blank.
                             strWSex = NpgsqlDataRdr("tenkikbn").ToString.Trim
                             If strWSex = "1" Then
-                                strKetsuekiCd = "治癒"
+                                strWTenki = "治癒"
                             ElseIf strWSex = "2" Then
-                                strKetsuekiCd = "死亡"
+                                strWTenki = "死亡"
                             ElseIf strWSex = "3" Then
-                                strKetsuekiCd = "中止"
+                                strWTenki = "中止"
                             Else
-                                strKetsuekiCd = ""
+                                strWTenki = ""
                             End If
-                            .Rows(intRow).Cells(7).Value = strKetsuekiCd        '転帰
+                            .Rows(intRow).Cells(7).Value = strWTenki        '転帰
                             .Rows(intRow).Cells(8).Value = Convert_ORCADate_Wareki2(NpgsqlDataRdr("tenkiymd").ToString.Trim)    '転帰日
 
                             ' utagaiflg 1 is suspected and 2 is acute; other values leave the cell
