@@ -322,7 +322,6 @@ Public Class frmMain
         '-----------------------------------
         Dim intRtn As Integer = 0
         Dim intRow As Integer = 0
-        Dim intGrRow As Integer = 0
         Dim intCnt1 As Integer = 0
         Dim intByomeiCnt As Integer = 0
         Dim strWIcd10Nm As String = ""
@@ -363,7 +362,6 @@ Public Class frmMain
             If Not NpgsqlDataRdr Is Nothing Then
                 If NpgsqlDataRdr.HasRows = True Then
                     intRow = -1
-                    intGrRow = 0
 
                     With dgvData
                         .Visible = False
@@ -383,7 +381,6 @@ Public Class frmMain
                                         intRow = intRow + 1
 
                                         .Rows.Add()
-                                        intGrRow = intGrRow + 1
                                         .Rows(intRow).Cells(0).Value = strWIcd10CommFirst
                                         .Rows(intRow).Cells(1).Value = strWIcd10Nm
                                         .Rows(intRow).Cells(2).Value = strWByomeiOld
@@ -419,7 +416,6 @@ Public Class frmMain
 
 
                                         .Rows.Add()
-                                        intGrRow = intGrRow + 1
                                         ' Empty code and ICD name cells mark a subtotal row.
                                         ' Set_Detail reads the empty name cell and clears the
                                         ' detail list instead of running a query.
@@ -451,7 +447,6 @@ Public Class frmMain
 
                         With dgvData
                             .Rows.Add()
-                            intGrRow = intGrRow + 1
                             .Rows(intRow).Cells(0).Value = strWIcd10CommFirst
                             .Rows(intRow).Cells(1).Value = strWIcd10Nm
                             .Rows(intRow).Cells(2).Value = strWByomeiOld
@@ -462,7 +457,6 @@ Public Class frmMain
                         intRow = intRow + 1
                         With dgvData
                             .Rows.Add()
-                            intGrRow = intGrRow + 1
                             .Rows(intRow).Cells(0).Value = ""
                             .Rows(intRow).Cells(1).Value = ""
                             .Rows(intRow).Cells(2).Value = "　　＜＜　" + strWIcd10CommFirst + " 小計　＞＞"
@@ -497,7 +491,6 @@ Public Class frmMain
         '-----------------------------------
         Dim intRtn As Integer = 0
         Dim intRow As Integer = 0
-        Dim intRowAreaCnt As Integer = 0
         Dim intCnt1 As Integer = 0
         Dim strWTenki As String = ""
         Dim strWSex As String = ""
@@ -521,7 +514,6 @@ Public Class frmMain
             If Not NpgsqlDataRdr Is Nothing Then
                 If NpgsqlDataRdr.HasRows = True Then
                     intRow = -1
-                    intRowAreaCnt = 0
                     With dgvData2
                         .Visible = False
                         Do While NpgsqlDataRdr.Read()
