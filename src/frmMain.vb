@@ -606,11 +606,9 @@ Public Class frmMain
         Dim strWWSQL1 As String
         Dim strWWSQL2 As String
         Dim strWWGroupby As String = ""
-        Dim strWWGroupby1 As String = ""
         Dim intgrcell As Integer
         Dim strDay1 As String
         Dim strDay2 As String
-        Dim YX As Point
 
         '
         strByomei = ""
@@ -620,8 +618,7 @@ Public Class frmMain
 
         With dgvData
             ' グリッドの現在選択状況
-            YX = .CurrentCellAddress
-            intgrcell = YX.Y
+            intgrcell = .CurrentCellAddress.Y
 
             ' An empty ICD name marks a subtotal row, or a code that Get_ICD10_Name did not find
             ' in icd.dat. For those rows the detail list is only cleared.
@@ -666,7 +663,7 @@ Public Class frmMain
                     strWWGroupby = strWWGroupby + " AND substr(sryymd,7,2) IN ('02','04','06','08','10','12','14','16','18','20','22','24','26','28','30')"
                 End If
 
-                strWWSQL = strWWSQL1 + strWWSQL2 + strWWGroupby + strWWGroupby1 + strWorder
+                strWWSQL = strWWSQL1 + strWWSQL2 + strWWGroupby + strWorder
                 intsetdata = Set_Data2(strWWSQL)
             End If
         End With
