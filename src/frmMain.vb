@@ -823,7 +823,6 @@ Public Class frmMain
 
     Private Function Set_ICD10() As Integer
         Dim intI As Integer = 0
-        Dim strWLINE As String = ""
         Dim strDatFile As String
         Dim objFile As Microsoft.VisualBasic.FileIO.TextFieldParser
         Dim strFields1() As String
